@@ -210,7 +210,7 @@ Public Class LOGINTableAdapter
      Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0"),  _
      Global.System.ComponentModel.Design.HelpKeywordAttribute("vs.data.TableAdapter")>  _
     Public Overloads Overridable Function Update(ByVal dataSet As SBADataSet) As Integer
-        Return Me.Adapter.Update(dataSet, "LOGIN")
+        Return Me.Adapter.Update(dataSet, "Table")
     End Function
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
