@@ -65,7 +65,7 @@ Public Class LOGINTableAdapter
             Dim i As Integer = 0
             Do While (i < Me.CommandCollection.Length)
                 If (Not (Me.CommandCollection(i)) Is Nothing) Then
-                    CType(Me.CommandCollection(i),Global.System.Data.SqlClient.SqlCommand).Connection = value
+                    Me.CommandCollection(i).Connection = value
                 End If
                 i = (i + 1)
             Loop
@@ -235,7 +235,7 @@ Public Class LOGINTableAdapter
         If (p2 Is Nothing) Then
             Throw New Global.System.ArgumentNullException("p2")
         Else
-            Me.Adapter.DeleteCommand.Parameters(0).Value = CType(p2,String)
+            Me.Adapter.DeleteCommand.Parameters(0).Value = p2
         End If
         Dim previousConnectionState As Global.System.Data.ConnectionState = Me.Adapter.DeleteCommand.Connection.State
         If ((Me.Adapter.DeleteCommand.Connection.State And Global.System.Data.ConnectionState.Open)  _
@@ -260,17 +260,17 @@ Public Class LOGINTableAdapter
         If (p1 Is Nothing) Then
             Throw New Global.System.ArgumentNullException("p1")
         Else
-            Me.Adapter.InsertCommand.Parameters(0).Value = CType(p1,String)
+            Me.Adapter.InsertCommand.Parameters(0).Value = p1
         End If
         If (Mot_de_pass Is Nothing) Then
             Me.Adapter.InsertCommand.Parameters(1).Value = Global.System.DBNull.Value
         Else
-            Me.Adapter.InsertCommand.Parameters(1).Value = CType(Mot_de_pass,String)
+            Me.Adapter.InsertCommand.Parameters(1).Value = Mot_de_pass
         End If
         If (Nom_d_utilisateur Is Nothing) Then
             Throw New Global.System.ArgumentNullException("Nom_d_utilisateur")
         Else
-            Me.Adapter.InsertCommand.Parameters(2).Value = CType(Nom_d_utilisateur,String)
+            Me.Adapter.InsertCommand.Parameters(2).Value = Nom_d_utilisateur
         End If
         Dim previousConnectionState As Global.System.Data.ConnectionState = Me.Adapter.InsertCommand.Connection.State
         If ((Me.Adapter.InsertCommand.Connection.State And Global.System.Data.ConnectionState.Open)  _
@@ -295,22 +295,22 @@ Public Class LOGINTableAdapter
         If (p1 Is Nothing) Then
             Throw New Global.System.ArgumentNullException("p1")
         Else
-            Me.Adapter.UpdateCommand.Parameters(0).Value = CType(p1,String)
+            Me.Adapter.UpdateCommand.Parameters(0).Value = p1
         End If
         If (Mot_de_pass Is Nothing) Then
             Me.Adapter.UpdateCommand.Parameters(1).Value = Global.System.DBNull.Value
         Else
-            Me.Adapter.UpdateCommand.Parameters(1).Value = CType(Mot_de_pass,String)
+            Me.Adapter.UpdateCommand.Parameters(1).Value = Mot_de_pass
         End If
         If (p2 Is Nothing) Then
             Throw New Global.System.ArgumentNullException("p2")
         Else
-            Me.Adapter.UpdateCommand.Parameters(2).Value = CType(p2,String)
+            Me.Adapter.UpdateCommand.Parameters(2).Value = p2
         End If
         If (Nom_d_utilisateur Is Nothing) Then
             Throw New Global.System.ArgumentNullException("Nom_d_utilisateur")
         Else
-            Me.Adapter.UpdateCommand.Parameters(3).Value = CType(Nom_d_utilisateur,String)
+            Me.Adapter.UpdateCommand.Parameters(3).Value = Nom_d_utilisateur
         End If
         Dim previousConnectionState As Global.System.Data.ConnectionState = Me.Adapter.UpdateCommand.Connection.State
         If ((Me.Adapter.UpdateCommand.Connection.State And Global.System.Data.ConnectionState.Open)  _
