@@ -184,8 +184,7 @@ Public Class LOGINTableAdapter
         If (Me.ClearBeforeFill = true) Then
             dataTable.Clear
         End If
-        Dim returnValue As Integer = Me.Adapter.Fill(dataTable)
-        Return returnValue
+        Return Me.Adapter.Fill(dataTable)
     End Function
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
@@ -243,8 +242,7 @@ Public Class LOGINTableAdapter
             Me.Adapter.DeleteCommand.Connection.Open
         End If
         Try 
-            Dim returnValue As Integer = Me.Adapter.DeleteCommand.ExecuteNonQuery
-            Return returnValue
+            Return Me.Adapter.DeleteCommand.ExecuteNonQuery
         Finally
             If (previousConnectionState = Global.System.Data.ConnectionState.Closed) Then
                 Me.Adapter.DeleteCommand.Connection.Close
@@ -278,8 +276,7 @@ Public Class LOGINTableAdapter
             Me.Adapter.InsertCommand.Connection.Open
         End If
         Try 
-            Dim returnValue As Integer = Me.Adapter.InsertCommand.ExecuteNonQuery
-            Return returnValue
+            Return Me.Adapter.InsertCommand.ExecuteNonQuery
         Finally
             If (previousConnectionState = Global.System.Data.ConnectionState.Closed) Then
                 Me.Adapter.InsertCommand.Connection.Close
@@ -318,8 +315,7 @@ Public Class LOGINTableAdapter
             Me.Adapter.UpdateCommand.Connection.Open
         End If
         Try 
-            Dim returnValue As Integer = Me.Adapter.UpdateCommand.ExecuteNonQuery
-            Return returnValue
+            Return Me.Adapter.UpdateCommand.ExecuteNonQuery
         Finally
             If (previousConnectionState = Global.System.Data.ConnectionState.Closed) Then
                 Me.Adapter.UpdateCommand.Connection.Close
